@@ -86,7 +86,7 @@ Public Class frmMain
 
             Using frmWork As New frmAccount
                 frmWork.dtParm = dtMst
-                frmWork.ShowMode = clsCommon.ShowMode.Add
+                frmWork.ShowMode = clsCommon.ShowMode.cAdd
                 frmWork.ShowDialog(Me)
                 ' The grid is reloaded whatever the dialog result, keeping the current check
                 ' states.
@@ -121,7 +121,7 @@ Public Class frmMain
                         With frmWork
                             .AccountID = grdAccount.CurrentRow.Cells("AccountID").Value.ToString
                             .dtParm = GetSelectRowData()
-                            .ShowMode = clsCommon.ShowMode.Upd
+                            .ShowMode = clsCommon.ShowMode.cEdt
                         End With
 
                         frmWork.ShowDialog(Me)
@@ -155,7 +155,7 @@ Public Class frmMain
                             With frmWork
                                 .AccountID = grdAccount.CurrentRow.Cells("AccountID").Value.ToString
                                 .dtParm = GetSelectRowData()
-                                .ShowMode = clsCommon.ShowMode.Upd
+                                .ShowMode = clsCommon.ShowMode.cEdt
                             End With
                             frmWork.ShowDialog(Me)
                             SetDispData()
@@ -189,7 +189,7 @@ Public Class frmMain
                     Using frmWork As New frmAccount
                         With frmWork
                             .dtParm = GetSelectRowData()
-                            .ShowMode = clsCommon.ShowMode.Del
+                            .ShowMode = clsCommon.ShowMode.cDlt
                         End With
                         frmWork.ShowDialog(Me)
                         SetDispData()
@@ -610,7 +610,7 @@ Public Class frmMain
         Dim dt As New DS01.ScheduleHistoryDataTable
 
         Try
-            conDream = clsHistoryDb.CreateConnect(FILE_DATA_PATH & "GdataHistory.mdb", "DB_PASSWORD_PLACEHOLDER")
+            conDream = clsDB.OpenDB(FILE_DATA_PATH & "GdataHistory.mdb", "DB_PASSWORD_PLACEHOLDER")
             '該当月の一覧を取得
             For index As Integer = 0 To dtAccount.Rows.Count - 1
                 dtWork = clsHistoryDb.GetDelSchedule(conDream, strDayFrom, strDayTo, dtAccount(index).AccountID, clsCommon.DivideNo)
