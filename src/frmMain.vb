@@ -80,6 +80,7 @@ Public Class frmMain
 
             Dim dtMst As New DS01.AccountMstDataTable
             Dim row As DS01.AccountMstRow = dtMst.NewAccountMstRow
+            row.DivideNo = clsCommon.DivideNo
             ' The blank row is added before the dialog opens, so dtParm always holds exactly one
             ' row.
             dtMst.AddAccountMstRow(row)
