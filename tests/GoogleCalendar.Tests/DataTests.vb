@@ -95,7 +95,7 @@ Public Class DataTests
 
     <Fact>
     Public Sub DeletionHistoryKeepsToItsAccountDivideNumberAndDates()
-        Dim strFile As String = TestDb.Make("GdataHistory", _
+        Dim strFile As String = TestDb.Make(TestDb.DataFolder, "GdataHistory", _
             "INSERT INTO ScheduleHistory VALUES ('a@example.com', 'c1', '2026/12/01', '');", _
             "INSERT INTO ScheduleHistory VALUES ('a@example.com', 'c1', '2026/12/31', '');", _
             "INSERT INTO ScheduleHistory VALUES ('a@example.com', 'c1', '2027/01/01', '');", _
