@@ -61,8 +61,8 @@ Module gCalsynchro
 
     ''' <summary>Removes the events on the deleted dates from the calendar's file, then adds the new ones.</summary>
     Private Sub WriteCalendar(ByVal strCalendar As String, ByVal delDates As List(Of String), ByVal dtNew As DS02.CalendarFormatDataTable)
+        Directory.CreateDirectory(Path.Combine(DataPath, "calendar"))
         Dim strFile As String = Path.Combine(DataPath, "calendar", strCalendar & ".xml")
-        Directory.CreateDirectory(Path.GetDirectoryName(strFile))
         Dim dtEvents As New DS02.CalendarFormatDataTable
         If File.Exists(strFile) Then dtEvents.ReadXml(strFile)
         For Each row As DS02.CalendarFormatRow In dtEvents.Rows.Cast(Of DS02.CalendarFormatRow).ToList()
