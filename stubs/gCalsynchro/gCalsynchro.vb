@@ -24,6 +24,9 @@ Module gCalsynchro
             dtCalendar.ReadXml(Path.Combine(DataPath, "Calendar.xml"))
             Dim dtDel As New DS01.ScheduleHistoryDataTable
             dtDel.ReadXml(Path.Combine(DataPath, "DelData.xml"))
+            For i As Integer = 0 To dtDel.Rows.Count - 1
+                dtDel(i).AccountID = clsEncryption.TripleDecryptString(dtDel(i).AccountID)
+            Next
 
             Dim dtErr As New DS01.AccountMstDataTable
             Dim strErrFile As String = Path.Combine(DataPath, "ErrAcount.xml")
@@ -35,7 +38,7 @@ Module gCalsynchro
                     Dim strAccount As String = clsEncryption.TripleDecryptString(dtAccount(i).AccountID)
                     Dim strCalendar As String = clsEncryption.TripleDecryptString(dtAccount(i).CalenderID)
                     Dim delDates As List(Of String) = dtDel.Rows.Cast(Of DS01.ScheduleHistoryRow) _
-                        .Where(Function(r) clsEncryption.TripleDecryptString(r.AccountID) = strAccount) _
+                        .Where(Function(r) r.AccountID = strAccount) _
                         .Select(Function(r) r.ScheduleDate).Distinct().ToList()
                     Try
                         WriteCalendar(strCalendar, delDates, dtCalendar)
