@@ -15,6 +15,8 @@ Public Class DS01
         Inherits TypedTable(Of AccountMstRow)
 
         Public Sub New()
+            ' YukoFg is Boolean because the list's check box cell reads only Boolean values; the
+            ' row's YukoFg property still gives and takes the strings "True" and "False".
             MyBase.New("AccountMst", Function(rb) New AccountMstRow(rb), _
                        TextColumn("AccountID"), _
                        TextColumn("AccountPass"), _
@@ -24,7 +26,7 @@ Public Class DS01
                        TextColumn("RemTime"), _
                        TextColumn("RemUnit"), _
                        TextColumn("DivideNo"), _
-                       TextColumn("YukoFg", "False"))
+                       New DataColumn("YukoFg", GetType(Boolean)) With {.DefaultValue = False})
         End Sub
 
         Public Function NewAccountMstRow() As AccountMstRow

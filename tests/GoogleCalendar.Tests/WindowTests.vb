@@ -23,6 +23,7 @@ Public Class WindowTests
             Assert.Equal("2026/12", frm.BnpiYmText.Text)
             Assert.Equal("2026/12/01 10:20:30", frm.lblUpddt.Text)
             Assert.Equal(Color.LightSkyBlue, frm.grdAccount.Rows(0).Cells(1).Style.BackColor)
+            Assert.Equal(Of Object)(True, frm.grdAccount.Rows(0).Cells("YukoFg").FormattedValue)
             Assert.Equal(Color.White, frm.grdAccount.Rows(1).Cells(0).Style.BackColor)
             Assert.True(frm.cmdSynchro.Enabled)
         End Using
