@@ -84,7 +84,7 @@ Partial Class frmPassWord
         Me.MinimizeBox = False
         Me.Name = "frmPassWord"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
-        Me.Text = "@dream-パスワード確認"
+        Me.Text = "パスワード確認"
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
