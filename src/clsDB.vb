@@ -191,12 +191,12 @@ Public Class clsDB
 
         Dim rowBatch As AccountMstRow = Dt(0)
 
-        ' The WHERE clause matches on AccountID only, so rows with that ID are updated under every
-        ' DivideNo. DivideNo and YukoFg are left unchanged.
+        ' Only the old ID's row under the row's DivideNo is updated; the same ID under another
+        ' DivideNo is kept. DivideNo and YukoFg are left unchanged.
         cmdRead.CommandText = "UPDATE GoogleAccountMst SET AccountID = ?,AccountPass = ?," & _
             "CalenderID = ?,RemFg = " & rowBatch.RemFg & "," & _
             "RemMethod = ?,RemTime = ?,RemUnit = ? " & _
-            "WHERE AccountID = ?"
+            "WHERE AccountID = ? AND DivideNo = ?"
         cmdRead.Parameters.AddWithValue("@AccountID", rowBatch.AccountID)
         cmdRead.Parameters.AddWithValue("@AccountPass", rowBatch.AccountPass)
         cmdRead.Parameters.AddWithValue("@CalenderID", rowBatch.CalenderID)
@@ -206,6 +206,7 @@ Public Class clsDB
         ' This value fills the WHERE placeholder, the old ID. Its name differs from the column
         ' name, but binding is by position, so only its place after RemUnit matters.
         cmdRead.Parameters.AddWithValue("@BeforeID", If(strBeforeID, String.Empty))
+        cmdRead.Parameters.AddWithValue("@DivideNo", If(rowBatch.DivideNo, String.Empty))
 
         rowBatch = Nothing
 
@@ -275,19 +276,22 @@ Public Class clsDB
     ''' <param name="Cn">Accessコネクション</param>
     ''' <param name="strAccountID">アカウントID</param>
     ''' <param name="strYukoFg">有効フラグ</param>
+    ''' <param name="strDivideNo">分割番号</param>
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Shared Function UpdYukoFg(ByVal Cn As OleDbConnection, _
                                      ByVal strAccountID As String, _
-                                     ByVal strYukoFg As String) As Boolean
+                                     ByVal strYukoFg As String, _
+                                     ByVal strDivideNo As String) As Boolean
 
         Dim cmdRead As OleDbCommand = Cn.CreateCommand()
 
         ' strYukoFg becomes part of the statement text. The update applies to that AccountID under
-        ' every DivideNo.
+        ' strDivideNo only.
         cmdRead.CommandText = "UPDATE GoogleAccountMst SET YukoFg = " & _
-                               strYukoFg & " WHERE AccountID = ?"
+                               strYukoFg & " WHERE AccountID = ? AND DivideNo = ?"
         cmdRead.Parameters.AddWithValue("@AccountID", If(strAccountID, String.Empty))
+        cmdRead.Parameters.AddWithValue("@DivideNo", If(strDivideNo, String.Empty))
 
         cmdRead.ExecuteNonQuery()
         cmdRead.Dispose()

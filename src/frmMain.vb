@@ -804,7 +804,7 @@ Public Class frmMain
             '更新
             For index As Integer = 0 To dtMst.Rows.Count - 1
                 ' Every listed account is written, whether or not its check changed.
-                clsDB.UpdYukoFg(conDream, dtMst(index).AccountID, dtMst(index).YukoFg)
+                clsDB.UpdYukoFg(conDream, dtMst(index).AccountID, dtMst(index).YukoFg, dtMst(index).DivideNo)
             Next
         Catch ex As Exception
             Logger.WarnOut(System.Reflection.MethodBase.GetCurrentMethod().Name, ex, Nothing, "", 0)

@@ -38,18 +38,22 @@ Public Class DataTests
 
     <Fact>
     Public Sub EditRenamesDeleteKeepsOtherDivideNumbersAndYukoFgIsSaved()
+        TestDb.Make(TestDb.DbFolder, "GoogleCalenderDB", "INSERT INTO GoogleAccountMst VALUES ('sato@example.com', 'other9', 'sato-2', FALSE, '', '', '', '2', TRUE);")
         Dim cn = clsDB.CreateConnect("GoogleCalenderDB.mdb", "DB_PASSWORD_PLACEHOLDER")
         Try
+            clsDB.UpdYukoFg(cn, "sato@example.com", "False", String.Empty)
             clsDB.UpdAccount(cn, OneAccount("sato2@example.com", String.Empty), "sato@example.com")
             Dim ids = clsDB.GetAccount(cn, String.Empty).Select().Select(Function(r) r("AccountID").ToString()).ToList()
             Assert.Equal({"sato2@example.com", "suzuki@example.com"}, ids)
+            Dim other As DS01.AccountMstRow = clsDB.GetAccount(cn, "2").Select("AccountID = 'sato@example.com'").Cast(Of DS01.AccountMstRow).Single()
+            Assert.Equal({"other9", "True"}, {other.AccountPass, other.YukoFg})
 
             clsDB.DelAccount(cn, "suzuki@example.com", "2")
             Assert.Equal(1, clsDB.GetAccountCount(cn, "suzuki@example.com", String.Empty))
             clsDB.DelAccount(cn, "suzuki@example.com", String.Empty)
             Assert.Equal(0, clsDB.GetAccountCount(cn, "suzuki@example.com", String.Empty))
 
-            clsDB.UpdYukoFg(cn, "takahashi@example.com", "False")
+            clsDB.UpdYukoFg(cn, "takahashi@example.com", "False", "2")
             Assert.Equal("False", clsDB.GetAccount(cn, "2")(0).YukoFg)
         Finally
             clsDB.DisposeConnect(cn)
