@@ -116,7 +116,7 @@ Public Class frmAccount
     ''' <remarks></remarks>
     Private Sub cmdUp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdUp.Click
         Dim strMsg As String = String.Empty
-        Dim cn As System.Data.OleDb.OleDbConnection
+        Dim cn As System.Data.OleDb.OleDbConnection = Nothing
         Dim intCnt As Integer
         Try
             Me.Enabled = False
@@ -212,8 +212,6 @@ Public Class frmAccount
                             , MessageBoxButtons.OK _
                             , MessageBoxIcon.Information)
 
-            'コネクト廃棄
-            clsDB.DisposeConnect(cn)
             Me.Close()
 
         Catch ex As Exception
@@ -233,6 +231,8 @@ Public Class frmAccount
         Finally
 
             ' Finally also runs after Me.Close and after each Exit Try.
+            'コネクト廃棄
+            clsDB.DisposeConnect(cn)
             Me.Enabled = True
             Me.Cursor = Cursors.Default
 

@@ -229,13 +229,12 @@ Public Class frmMain
                 Exit Sub
             End If
 
-            ' BnpiYmText always holds "yyyy/MM": characters 0-3 are the year and 5-6 the month.
-            ' For "2011/11" the range starts on 2011/11/01.
-            Dim strDayFrom As String = ConvertDatetime(DateSerial(Integer.Parse(BnpiYmText.Text.Substring(0, 4)), Integer.Parse(BnpiYmText.Text.Substring(5, 2)), 1))
-            ' Month + 1 on day 1, minus one day, gives the last day of the month. For "2011/11"
-            ' that is 2011/11/30. For "2011/12", DateSerial(2011, 13, 1) rolls over to 2012/01/01,
-            ' so the result is 2011/12/31.
-            Dim strDayTo As String = ConvertDatetime(DateSerial(Integer.Parse(BnpiYmText.Text.Substring(0, 4)), Integer.Parse(BnpiYmText.Text.Substring(5, 2)) + 1, 1).AddDays(-1))
+            ' BnpiYmText always holds "yyyy/MM" (Gregorian): characters 0-3 are the year and 5-6
+            ' the month. For "2011/11" the range starts on 2011/11/01.
+            Dim strDayFrom As String = ConvertDatetime(New DateTime(Integer.Parse(BnpiYmText.Text.Substring(0, 4)), Integer.Parse(BnpiYmText.Text.Substring(5, 2)), 1))
+            ' One month on from day 1, minus one day, gives the last day of the month. For
+            ' "2011/11" that is 2011/11/30; for "2011/12" it is 2012/01/01 - 1 = 2011/12/31.
+            Dim strDayTo As String = ConvertDatetime(New DateTime(Integer.Parse(BnpiYmText.Text.Substring(0, 4)), Integer.Parse(BnpiYmText.Text.Substring(5, 2)), 1).AddMonths(1).AddDays(-1))
 
             'Dreamデータからデータ取得
             Dim dtSchedule As DS02.CalendarFormatDataTable = GetSchedule(strDayFrom, strDayTo)
@@ -289,6 +288,7 @@ Public Class frmMain
             Logger.WarnOut("[cmdSynchro_Click]", ex, Nothing, "", 0)
             blnErrFg = True
         Finally
+            p.Dispose()
             Me.Enabled = True
             Me.Cursor = Cursors.Default
         End Try
@@ -373,7 +373,9 @@ Public Class frmMain
             ' The cell is filled with its own BackColor instead of the selection colour, so the
             ' blue, white or red marks stay visible on the selected row. A blue frame shows the
             ' selection instead.
-            e.Graphics.FillRectangle(New SolidBrush(e.CellStyle.BackColor), e.CellBounds)
+            Using backBrush As New SolidBrush(e.CellStyle.BackColor)
+                e.Graphics.FillRectangle(backBrush, e.CellBounds)
+            End Using
             If (e.PaintParts And DataGridViewPaintParts.SelectionBackground) = _
                 DataGridViewPaintParts.SelectionBackground AndAlso _
                 (e.State And DataGridViewElementStates.Selected) = _
@@ -400,7 +402,7 @@ Public Class frmMain
             Me.Cursor = Cursors.WaitCursor
             ' Moves forward one month. "2011/12" becomes "2012/01". Substring(0, 7) keeps only
             ' "yyyy/MM".
-            Dim dtmYM As DateTime = DateAdd(DateInterval.Month, 1, DateTime.Parse(BnpiYmText.Text))
+            Dim dtmYM As DateTime = DateAdd(DateInterval.Month, 1, DateTime.Parse(BnpiYmText.Text, System.Globalization.DateTimeFormatInfo.InvariantInfo))
             Dim strYM As String = ConvertDatetime(dtmYM)
             BnpiYmText.Text = strYM.Substring(0, 7)
         Catch ex As Exception
@@ -417,7 +419,7 @@ Public Class frmMain
     Private Sub BindingNavigatorMovePreviousItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BindingNavigatorMovePreviousItem.Click
         Try
             Me.Cursor = Cursors.WaitCursor
-            Dim dtmYM As DateTime = DateAdd(DateInterval.Month, -1, DateTime.Parse(BnpiYmText.Text))
+            Dim dtmYM As DateTime = DateAdd(DateInterval.Month, -1, DateTime.Parse(BnpiYmText.Text, System.Globalization.DateTimeFormatInfo.InvariantInfo))
             Dim strYM As String = ConvertDatetime(dtmYM)
 
             ' 1900 is the lower bound for the shown year. Moving forward has no upper bound.
@@ -444,7 +446,7 @@ Public Class frmMain
             Me.Cursor = Cursors.WaitCursor
             ' Despite the button name, this moves one year forward, not to a last entry. "2011/11"
             ' becomes "2012/11".
-            Dim dtmYM As DateTime = DateAdd(DateInterval.Year, 1, DateTime.Parse(BnpiYmText.Text))
+            Dim dtmYM As DateTime = DateAdd(DateInterval.Year, 1, DateTime.Parse(BnpiYmText.Text, System.Globalization.DateTimeFormatInfo.InvariantInfo))
             Dim strYM As String = ConvertDatetime(dtmYM)
             BnpiYmText.Text = strYM.Substring(0, 7)
         Catch ex As Exception
@@ -463,7 +465,7 @@ Public Class frmMain
             Me.Cursor = Cursors.WaitCursor
             ' This moves one year back. The same 1900 lower bound applies as for the
             ' previous-month button.
-            Dim dtmYM As DateTime = DateAdd(DateInterval.Year, -1, DateTime.Parse(BnpiYmText.Text))
+            Dim dtmYM As DateTime = DateAdd(DateInterval.Year, -1, DateTime.Parse(BnpiYmText.Text, System.Globalization.DateTimeFormatInfo.InvariantInfo))
             Dim strYM As String = ConvertDatetime(dtmYM)
 
             If Val(strYM.Substring(0, 4)) < 1900 Then
@@ -928,13 +930,13 @@ Public Class frmMain
 
     ''' <summary>日付をyyyy/MM/ddで返却</summary>
     Public Shared Function ConvertDatetime(ByVal dtParm As DateTime) As String
-        ' Callers cut the result by position: 0-3 for the year and 0-6 for "yyyy/MM". The year
-        ' must stay at 0-3 and the month at 5-6.
+        ' Callers cut the result by position: 0-3 for the year and 0-6 for "yyyy/MM". The date is
+        ' written in the Gregorian calendar with "/", whatever the machine's culture.
         Try
             Dim strFormatDate As String = String.Empty
             Dim cultureInfoEn As System.Globalization.CultureInfo = New System.Globalization.CultureInfo("en-US", True)
             cultureInfoEn.DateTimeFormat.Calendar = New System.Globalization.GregorianCalendar()
-            strFormatDate = String.Format(dtParm.ToString("yyyy/MM/dd"), cultureInfoEn)
+            strFormatDate = dtParm.ToString("yyyy/MM/dd", cultureInfoEn)
 
             Return strFormatDate
         Catch ex As Exception

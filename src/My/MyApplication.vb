@@ -111,6 +111,7 @@ Namespace My
                     System.Windows.Forms.MessageBox.Show(ex.Message, "更新エラー", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
                 Finally
                     si = Nothing
+                    p.Dispose()
                     p = Nothing
                 End Try
             End If
