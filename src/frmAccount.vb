@@ -44,13 +44,13 @@ Public Class frmAccount
     ''' 表示モード
     ''' </summary>
     ''' <remarks></remarks>
-    Private MintShowModde As clsCommon.ShowMode
+    Private MintShowMode As clsCommon.ShowMode
     Public Property ShowMode() As clsCommon.ShowMode
         Set(ByVal Value As clsCommon.ShowMode)
-            MintShowModde = Value
+            MintShowMode = Value
         End Set
         Get
-            Return (MintShowModde)
+            Return (MintShowMode)
         End Get
     End Property
 
