@@ -72,12 +72,9 @@ Public Class clsDB
 
             End If
 
-            Dim getDBPath As String = String.Empty
-            getDBPath = gCalCommon.clsCommon.DreamDBPath
-
             ' DreamDBPath goes directly in front of strMdbName, so any separator between them must
             ' already be part of DreamDBPath.
-            MdbPath = MdbPath & "\" & getDBPath & strMdbName
+            MdbPath = MdbPath & "\" & gCalCommon.clsCommon.DreamDBPath & strMdbName
 
             Dim MyConStr As String = "Provider=Microsoft.Jet.OLEDB.4.0;"
             MyConStr &= "Data Source=" & MdbPath & ";"
@@ -150,7 +147,7 @@ Public Class clsDB
         Dim cmdRead As OleDbCommand = Cn.CreateCommand()
 
         ' Only the first row of Dt is written. An empty table fails here before any SQL runs.
-        Dim rowBatch As AccountMstRow = Dt(0)
+        Dim rowAccount As AccountMstRow = Dt(0)
 
         ' RemFg and YukoFg are written into the SQL text as they are, not as parameters. Their
         ' string form must therefore be a value Jet accepts in that position. The seven '?'
@@ -159,19 +156,19 @@ Public Class clsDB
         cmdRead.CommandText = "INSERT INTO GoogleAccountMst (AccountID, AccountPass, CalenderID, RemFg, " & _
                               "RemMethod, RemTime, RemUnit, DivideNo, YukoFg)" & _
         "VALUES (?,?,?," & _
-        rowBatch.RemFg & ",?,?,?," & _
-        "?," & rowBatch.YukoFg & ")"
+        rowAccount.RemFg & ",?,?,?," & _
+        "?," & rowAccount.YukoFg & ")"
         ' OLE DB binds parameters by position, not by name, so the order of these calls must match
         ' the order of the '?' marks in CommandText.
-        cmdRead.Parameters.AddWithValue("@AccountID", rowBatch.AccountID)
-        cmdRead.Parameters.AddWithValue("@AccountPass", rowBatch.AccountPass)
-        cmdRead.Parameters.AddWithValue("@CalenderID", rowBatch.CalenderID)
-        cmdRead.Parameters.AddWithValue("@RemMethod", rowBatch.RemMethod)
-        cmdRead.Parameters.AddWithValue("@RemTime", rowBatch.RemTime)
-        cmdRead.Parameters.AddWithValue("@RemUnit", rowBatch.RemUnit)
-        cmdRead.Parameters.AddWithValue("@DivideNo", rowBatch.DivideNo)
+        cmdRead.Parameters.AddWithValue("@AccountID", rowAccount.AccountID)
+        cmdRead.Parameters.AddWithValue("@AccountPass", rowAccount.AccountPass)
+        cmdRead.Parameters.AddWithValue("@CalenderID", rowAccount.CalenderID)
+        cmdRead.Parameters.AddWithValue("@RemMethod", rowAccount.RemMethod)
+        cmdRead.Parameters.AddWithValue("@RemTime", rowAccount.RemTime)
+        cmdRead.Parameters.AddWithValue("@RemUnit", rowAccount.RemUnit)
+        cmdRead.Parameters.AddWithValue("@DivideNo", rowAccount.DivideNo)
 
-        rowBatch = Nothing
+        rowAccount = Nothing
 
         cmdRead.ExecuteNonQuery()
         cmdRead.Dispose()
@@ -189,26 +186,26 @@ Public Class clsDB
     Public Shared Function UpdAccount(ByVal Cn As OleDbConnection, ByVal Dt As AccountMstDataTable, ByVal strBeforeID As String) As Boolean
         Dim cmdRead As OleDbCommand = Cn.CreateCommand()
 
-        Dim rowBatch As AccountMstRow = Dt(0)
+        Dim rowAccount As AccountMstRow = Dt(0)
 
         ' Only the old ID's row under the row's DivideNo is updated; the same ID under another
         ' DivideNo is kept. DivideNo and YukoFg are left unchanged.
         cmdRead.CommandText = "UPDATE GoogleAccountMst SET AccountID = ?,AccountPass = ?," & _
-            "CalenderID = ?,RemFg = " & rowBatch.RemFg & "," & _
+            "CalenderID = ?,RemFg = " & rowAccount.RemFg & "," & _
             "RemMethod = ?,RemTime = ?,RemUnit = ? " & _
             "WHERE AccountID = ? AND DivideNo = ?"
-        cmdRead.Parameters.AddWithValue("@AccountID", rowBatch.AccountID)
-        cmdRead.Parameters.AddWithValue("@AccountPass", rowBatch.AccountPass)
-        cmdRead.Parameters.AddWithValue("@CalenderID", rowBatch.CalenderID)
-        cmdRead.Parameters.AddWithValue("@RemMethod", rowBatch.RemMethod)
-        cmdRead.Parameters.AddWithValue("@RemTime", rowBatch.RemTime)
-        cmdRead.Parameters.AddWithValue("@RemUnit", rowBatch.RemUnit)
+        cmdRead.Parameters.AddWithValue("@AccountID", rowAccount.AccountID)
+        cmdRead.Parameters.AddWithValue("@AccountPass", rowAccount.AccountPass)
+        cmdRead.Parameters.AddWithValue("@CalenderID", rowAccount.CalenderID)
+        cmdRead.Parameters.AddWithValue("@RemMethod", rowAccount.RemMethod)
+        cmdRead.Parameters.AddWithValue("@RemTime", rowAccount.RemTime)
+        cmdRead.Parameters.AddWithValue("@RemUnit", rowAccount.RemUnit)
         ' This value fills the WHERE placeholder, the old ID. Its name differs from the column
         ' name, but binding is by position, so only its place after RemUnit matters.
         cmdRead.Parameters.AddWithValue("@BeforeID", If(strBeforeID, String.Empty))
-        cmdRead.Parameters.AddWithValue("@DivideNo", If(rowBatch.DivideNo, String.Empty))
+        cmdRead.Parameters.AddWithValue("@DivideNo", If(rowAccount.DivideNo, String.Empty))
 
-        rowBatch = Nothing
+        rowAccount = Nothing
 
         cmdRead.ExecuteNonQuery()
         cmdRead.Dispose()
