@@ -40,19 +40,19 @@ Namespace My
 
             Dim getAssemblyFile As String = System.Reflection.Assembly.GetExecutingAssembly().Location()
             Dim pluginDirectoryName As String = System.IO.Path.GetDirectoryName(getAssemblyFile)
-            Dim pluginParentDirectoryName As String = System.IO.Path.GetFileName(pluginDirectoryName)
+            Dim pluginFolderName As String = System.IO.Path.GetFileName(pluginDirectoryName)
             ' Only the second character of the folder name is read, so a folder named "C2" gives 2
             ' and one named "C12" gives 1. A non-digit gives 0, and a name shorter than two
             ' characters throws.
-            Dim plugNumber As Integer = CInt(Microsoft.VisualBasic.Val(pluginParentDirectoryName.Chars(1)))
+            Dim plugNumber As Integer = CInt(Microsoft.VisualBasic.Val(pluginFolderName.Chars(1)))
 
             '2012/12　DB名パラメータで渡すように変更
             Dim dbDifName As String
-            Dim getParamDBName As String = Microsoft.VisualBasic.Command
+            Dim commandLine As String = Microsoft.VisualBasic.Command
 
             ' An empty command line means the host did not launch the program, so startup is
             ' cancelled.
-            If String.IsNullOrEmpty(getParamDBName) Then
+            If String.IsNullOrEmpty(commandLine) Then
                 MsgBox("起動できません！＠dreamから起動してください", MsgBoxStyle.Exclamation, "＠dream")
                 e.Cancel = True
                 Return
@@ -62,16 +62,16 @@ Namespace My
             Dim procDupli As Process
 
             'プロセス名一覧を取得
-            Dim myProcName As Process() = Process.GetProcessesByName(nowProc.ProcessName)
+            Dim sameNameProcs As Process() = Process.GetProcessesByName(nowProc.ProcessName)
 
             '2重起動チェック
-            For Each procDupli In myProcName
+            For Each procDupli In sameNameProcs
                 '同じプロセスIDでなくて、パスが同じならば多重起動していると判断
                 If procDupli.Id <> nowProc.Id Then
                     ' Another process counts as a second copy when its executable path contains
                     ' argument 6, so at least seven arguments are required. Environment.Exit ends
                     ' the process at once, and the Return below is never reached.
-                    If procDupli.MainModule.FileName.ToLower.Contains(My.Application.CommandLineArgs(6).ToLower.ToString) Then
+                    If procDupli.MainModule.FileName.ToLower.Contains(My.Application.CommandLineArgs(6).ToLower) Then
                         Environment.Exit(0)
                         Return
                     End If
@@ -80,7 +80,7 @@ Namespace My
 
             ' With plugNumber 3, an argument 2 containing "b_db" gives
             ' "dreamprogre/soft/plugin/B3"; otherwise the result is "…/c3".
-            If (My.Application.CommandLineArgs(2).ToLower.ToString.Contains("b_db")) Then
+            If (My.Application.CommandLineArgs(2).ToLower.Contains("b_db")) Then
                 dbDifName = "dreamprogre/soft/plugin/B" & plugNumber
             Else
                 dbDifName = "dreamprogre/soft/plugin/c" & plugNumber
