@@ -265,9 +265,7 @@ Public Class frmMain
             'Dataをxml出力
             OutPutxml(dtAccount, dtSchedule, dtDelSchedule)
 
-            Dim StartupPath As String = Application.StartupPath & "\plugin\gCalsynchro.exe"
-
-            p.StartInfo.FileName = StartupPath
+            p.StartInfo.FileName = Application.StartupPath & "\plugin\gCalsynchro.exe"
             p.StartInfo.Arguments = "dream"
             ' The form is TopMost, so it is lowered while the external program runs and raised
             ' again afterwards.
@@ -583,7 +581,6 @@ Public Class frmMain
     Private Function GetSchedule(ByVal strDayFrom As String, ByVal strDayTo As String) As CalendarFormatDataTable
         Dim conDream As OleDb.OleDbConnection = Nothing
         Dim dtScheduleWk As New ScheduleDataTable
-        Dim dtSchedule As New ScheduleDataTable
 
         Try
             conDream = clsDB.CreateConnect(clsCommon.DreamDB, clsCommon.DreamDBPassword)
@@ -592,9 +589,7 @@ Public Class frmMain
             dtScheduleWk = clsDB.GetSchedule(conDream, strDayFrom, strDayTo)
 
             '取得データを整形
-            Dim dtCal As CalendarFormatDataTable = EditScheduleData(dtScheduleWk)
-
-            Return dtCal
+            Return EditScheduleData(dtScheduleWk)
 
         Catch ex As Exception
             Logger.WarnOut(System.Reflection.MethodBase.GetCurrentMethod().Name, ex, Nothing, "", 0)
@@ -640,7 +635,7 @@ Public Class frmMain
         Try
             For index As Integer = 0 To dt.Rows.Count - 1
                 Dim row As CalendarFormatRow = dtWork.NewCalendarFormatRow
-                With DirectCast(dt(index), DS02.ScheduleRow)
+                With dt(index)
 
                     row.顧客番号 = .顧客番号
                     ' The name is stored encrypted both in its own column and inside the
@@ -821,40 +816,36 @@ Public Class frmMain
     ''' <remarks></remarks>
     Private Sub OutPutxml(ByRef dtAccount As DS01.AccountMstDataTable, ByRef dtCalendar As DS02.CalendarFormatDataTable, ByRef dtDelData As DS01.ScheduleHistoryDataTable)
         Dim account As String = String.Empty
-        Dim cal As String
+        Dim cal As String = String.Empty
         Dim encAccount As String = String.Empty
-        cal = String.Empty
         Dim encCal As String = String.Empty
         Try
             '暗号化
-            Dim dt As AccountMstDataTable = dtAccount
-            For i As Integer = 0 To dt.Rows.Count - 1
-                dt.Item(i).AccountID = clsEncryption.TripleEncryptString(dt.Item(i).AccountID)
-                dt.Item(i).AccountPass = clsEncryption.TripleEncryptString(dt.Item(i).AccountPass)
-                dt.Item(i).CalenderID = clsEncryption.TripleEncryptString(dt.Item(i).CalenderID)
+            For i As Integer = 0 To dtAccount.Rows.Count - 1
+                dtAccount.Item(i).AccountID = clsEncryption.TripleEncryptString(dtAccount.Item(i).AccountID)
+                dtAccount.Item(i).AccountPass = clsEncryption.TripleEncryptString(dtAccount.Item(i).AccountPass)
+                dtAccount.Item(i).CalenderID = clsEncryption.TripleEncryptString(dtAccount.Item(i).CalenderID)
             Next
-            Dim dt2 As ScheduleHistoryDataTable = dtDelData
-            For i As Integer = 0 To dt2.Rows.Count - 1
+            For i As Integer = 0 To dtDelData.Rows.Count - 1
                 ' A value is encrypted only when it differs from the previous row. GetDelSchedule
                 ' appends rows account by account, so runs of the same account reuse the last
                 ' result.
-                If Not account.Equals(dt2.Item(i).AccountID) Then
-                    account = dt2.Item(i).AccountID
+                If Not account.Equals(dtDelData.Item(i).AccountID) Then
+                    account = dtDelData.Item(i).AccountID
                     encAccount = clsEncryption.TripleEncryptString(account)
                 End If
-                If Not cal.Equals(dt2.Item(i).CalenderID) Then
-                    cal = dt2.Item(i).CalenderID
+                If Not cal.Equals(dtDelData.Item(i).CalenderID) Then
+                    cal = dtDelData.Item(i).CalenderID
                     encCal = clsEncryption.TripleEncryptString(cal)
                 End If
-                dt2.Item(i).AccountID = encAccount
-                dt2.Item(i).CalenderID = encCal
+                dtDelData.Item(i).AccountID = encAccount
+                dtDelData.Item(i).CalenderID = encCal
             Next
-            Dim strPath As String = FILE_DATA_PATH
             ' All three files are written before gCalsynchro.exe is started in cmdSynchro_Click.
             ' Each file is overwritten on every run.
-            dtAccount.WriteXml(strPath & "Account.xml")
-            dtCalendar.WriteXml(strPath & "Calendar.xml")
-            dtDelData.WriteXml(strPath & "DelData.xml")
+            dtAccount.WriteXml(FILE_DATA_PATH & "Account.xml")
+            dtCalendar.WriteXml(FILE_DATA_PATH & "Calendar.xml")
+            dtDelData.WriteXml(FILE_DATA_PATH & "DelData.xml")
         Catch ex As Exception
             Logger.WarnOut(System.Reflection.MethodBase.GetCurrentMethod().Name, ex, Nothing, "", 0)
             Throw ex
@@ -933,12 +924,9 @@ Public Class frmMain
         ' Callers cut the result by position: 0-3 for the year and 0-6 for "yyyy/MM". The date is
         ' written in the Gregorian calendar with "/", whatever the machine's culture.
         Try
-            Dim strFormatDate As String = String.Empty
             Dim cultureInfoEn As System.Globalization.CultureInfo = New System.Globalization.CultureInfo("en-US", True)
             cultureInfoEn.DateTimeFormat.Calendar = New System.Globalization.GregorianCalendar()
-            strFormatDate = dtParm.ToString("yyyy/MM/dd", cultureInfoEn)
-
-            Return strFormatDate
+            Return dtParm.ToString("yyyy/MM/dd", cultureInfoEn)
         Catch ex As Exception
             Logger.WarnOut(System.Reflection.MethodBase.GetCurrentMethod().Name, ex, Nothing, "", 0)
             Throw ex
