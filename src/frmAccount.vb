@@ -9,7 +9,7 @@ Public Class frmAccount
 
 #Region "定数"
     ''メールアドレス禁則文字列(0x20〜0x2fまで;<=>?@、0x3a〜0x3fまで[\]^_`、0x7b〜0x7eまで{|}~ のコード表に載っているもの)
-    Private Const PRESS_EMAILADDRESS_STYLE As String = "[!:;\""#$&()|`{*}<>!?'^~=%/+, ]"
+    Private Const EMAILADDRESS_PROHIBITION_CHARS As String = "[!:;\""#$&()|`{*}<>!?'^~=%/+, ]"
     Private Const MODE_ADD As String = "登録"
     Private Const MODE_UPD As String = "編集"
     Private Const MODE_DEL As String = "削除"
@@ -481,8 +481,8 @@ Public Class frmAccount
         Dim strBuf As String = strChar
 
         ' Mid is 1-based, so the index runs from 1 to Length inclusive.
-        For i = 1 To PRESS_EMAILADDRESS_STYLE.Length
-            strBuf = Replace(strBuf, Mid(PRESS_EMAILADDRESS_STYLE, CInt(i), 1), String.Empty)
+        For i = 1 To EMAILADDRESS_PROHIBITION_CHARS.Length
+            strBuf = Replace(strBuf, Mid(EMAILADDRESS_PROHIBITION_CHARS, CInt(i), 1), String.Empty)
             ' VB Replace returns Nothing for an empty input, not "", so this keeps the next
             ' Replace and the return value from seeing Nothing.
             If IsNothing(strBuf) Then
